@@ -1,4 +1,5 @@
 Imports ADODB
+Imports NorviNo.Serv
 Imports C1.Win.C1FlexGrid
 
 

@@ -303,7 +303,7 @@ Public Class Serv
     ''' Doubles every single quote so the text can sit inside a SQL string literal: "d'agua" becomes
     ''' "d''agua". DBNull gives "".
     ''' </summary>
-    Function DoubleApice(xString)
+    Shared Function DoubleApice(xString)
         Dim digitado As String = xString.ToString,
             buffer As Object = "", ii As Integer, jj As Integer
 

@@ -1,0 +1,30 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    '''<summary>
+    '''  The strongly typed resources of My Project/Resources.resx.
+    '''</summary>
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+     Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("NorviNo.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property arrow_down_green() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("arrow_down_green"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
