@@ -221,7 +221,7 @@ Public Class FormEnvioSAP
         End Try
     End Sub
 
-    Private Sub Datagridviewetiquetas_SelectedCahnged(sender As Object, e As EventArgs)
+    Private Sub Datagridviewetiquetas_SelectedCahnged(sender As Object, e As EventArgs) Handles DataGridViewEtiquetas.SelectionChanged
 
         If Load = True Then
             Exit Sub
@@ -253,10 +253,9 @@ Public Class FormEnvioSAP
             CodZPL = CodZPL.Replace("^XA" & vbNewLine & "^CI27" & vbNewLine & "^XZ", "")
             CodZPL = CodZPL.Replace("CT~~CD,~CC^~CT~", "")
             Dim Linhas() As String
-            ' With CRLF text, the split on CR leaves an LF at the start of each later line. The
-            ' ^XA test trims, but the kept lines carry that LF into Codigonovo.
+            ' CRLF text is split on the whole line break, so no LF is left in the lines.
             If CodZPL.Contains(vbNewLine) Then
-                Linhas = CodZPL.Split(vbCr)
+                Linhas = CodZPL.Split({vbNewLine}, StringSplitOptions.None)
             Else
                 Linhas = CodZPL.Split(vbLf)
             End If
