@@ -76,7 +76,7 @@ Public Class Serv
     Private Sub PastaCriar(local As String)
 
         If Not Directory.Exists(LocalPasta) Then
-            Dim pasta As DirectoryInfo = Directory.CreateDirectory(local)
+            Dim pasta As DirectoryInfo = Directory.CreateDirectory(LocalPasta)
 
         End If
 
@@ -219,13 +219,12 @@ Public Class Serv
 
     ''' <summary>
     ''' LineLength must be greater than zero. Example: "0123456789" with 4 gives "0123", "4567" and
-    ''' "89", each on its own line. When the length is an exact multiple, the last pass (i = length)
-    ''' adds one empty line.
+    ''' "89", each on its own line; "01234567" with 4 gives two lines.
     ''' </summary>
     Public Function SplitatLength(ByVal LineLength As Integer, ByVal InputString As String) As String
         Dim sb As New StringBuilder
         Dim j As Integer = InputString.Length
-        For i As Integer = 0 To j Step LineLength
+        For i As Integer = 0 To j - 1 Step LineLength
             If (i + LineLength) <= InputString.Length Then
                 sb.AppendLine(InputString.Substring(i, LineLength))
             Else
@@ -296,7 +295,7 @@ Public Class Serv
 
         Dim VALOR_ As String = FormatNumber(Valor.Replace(".", ","), QuantidadeCasas)
 
-        Return Valor
+        Return VALOR_
     End Function
 
     ''' <summary>
