@@ -25,6 +25,14 @@ Module Auxiliar
         Return linhas
     End Function
 
+    ''' <summary>A port of 127.0.0.1 on which nothing listens.</summary>
+    Function PortaFechada() As Integer
+        Dim ouvinte As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        ouvinte.Start()
+        PortaFechada = CType(ouvinte.LocalEndpoint, Net.IPEndPoint).Port
+        ouvinte.Stop()
+    End Function
+
 End Module
 
 ''' <summary>

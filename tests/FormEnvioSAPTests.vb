@@ -49,13 +49,6 @@ Public Class FormEnvioSAPTests
         End Using
     End Function
 
-    Private Function PortaFechada() As Integer
-        Dim ouvinte As New TcpListener(IPAddress.Loopback, 0)
-        ouvinte.Start()
-        PortaFechada = CType(ouvinte.LocalEndpoint, IPEndPoint).Port
-        ouvinte.Stop()
-    End Function
-
     <Fact>
     Public Sub AbrirListaEtiquetasPorNomeEImpressoras()
         NovaEtiqueta(1, "Pallet", "^XA^XZ")

@@ -25,6 +25,10 @@ Public Class FrmEtiquetasMovTests
         Return Consultar("select concat_ws('|', Campo, Descrizione, CampoTipo, Formato, CampoZPL, Origem, CampoInterno, Expressao, idDadosAdd) v from etiquetasmov where idEtiquetas = " & Etiqueta & " order by idEtiquetasMov")
     End Function
 
+    Private Function UltimoCampo() As String
+        Return Consultar("select max(idEtiquetasMov) v from etiquetasmov").Single()
+    End Function
+
     Private Function Valores(combo As ComboBox) As String()
         Return combo.Items.Cast(Of NorviNo.CaricaCombo).Select(Function(c) c.Valor).ToArray()
     End Function
@@ -107,7 +111,7 @@ Public Class FrmEtiquetasMovTests
     Public Sub CampoExistenteCarregaEAtualiza()
         Executar("insert into etiquetasmov (idEtiquetas, Campo, Descrizione, CampoTipo, Formato, CampoZPL, Origem, CampoInterno, Expressao) values " &
                  "(" & Etiqueta & ", 'Peso', 'Peso liquido', 'Double', 'x4;N2', 'FN5', 'balanca', 'pesoformatado', 'pesoformatado*2')")
-        Dim id = Consultar("select max(idEtiquetasMov) v from etiquetasmov").Single()
+        Dim id = UltimoCampo()
         Dim frm = Abrir(id)
         Assert.True(frm.BtExcluir.Visible)
         Assert.Equal({"Peso", "Peso liquido", "FN5", "x4;N2", "pesoformatado*2", "balanca", "pesoformatado", "Double"},
@@ -124,7 +128,7 @@ Public Class FrmEtiquetasMovTests
     <Fact>
     Public Sub CampoValorFixoExistenteMostraOTexto()
         Executar("insert into etiquetasmov (idEtiquetas, Campo, CampoTipo, CampoZPL, Origem, CampoInterno) values (" & Etiqueta & ", 'Pais', 'String', 'FN7', 'ValorFixo', 'Brasil')")
-        Dim frm = Abrir(Consultar("select max(idEtiquetasMov) v from etiquetasmov").Single())
+        Dim frm = Abrir(UltimoCampo())
         Assert.Equal("ValorFixo", frm.CbOrigem.SelectedValue)
         Assert.Equal("Brasil", frm.rtbDadosFixos.Text)
         frm.rtbDadosFixos.Text = "Portugal"
@@ -135,7 +139,7 @@ Public Class FrmEtiquetasMovTests
     <Fact>
     Public Sub ExcluirApagaComSimESairCancela()
         Executar("insert into etiquetasmov (idEtiquetas, Campo, CampoZPL, Origem) values (" & Etiqueta & ", 'Lote', 'FN1', 'sistema')")
-        Dim id = Consultar("select max(idEtiquetasMov) v from etiquetasmov").Single()
+        Dim id = UltimoCampo()
         Dim frm = Abrir(id)
         Using msg As New Mensagens With {.Resposta = DialogResult.No}
             frm.BtExcluir.PerformClick()
@@ -170,7 +174,7 @@ Public Class FrmEtiquetasMovTests
         frm.Close()
 
         ' An existing field renamed onto another field's name.
-        frm = Abrir(Consultar("select max(idEtiquetasMov) v from etiquetasmov").Single())
+        frm = Abrir(UltimoCampo())
         frm.TxtCampo.Text = "Lote"
         Assert.Equal({"Campo já existente"}, Concluir(frm))
         frm.Close()

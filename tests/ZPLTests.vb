@@ -49,11 +49,7 @@ Public Class ZPLTests
 
     <Fact>
     Public Sub EnviaZebraAPortaFechadaDaErro()
-        Dim ouvinte As New TcpListener(IPAddress.Loopback, 0)
-        ouvinte.Start()
-        Dim porta = CType(ouvinte.LocalEndpoint, IPEndPoint).Port
-        ouvinte.Stop()
-        Dim r = New NorviNo.ZPL().EnviaZebra("^XA^XZ", "127.0.0.1", porta)
+        Dim r = New NorviNo.ZPL().EnviaZebra("^XA^XZ", "127.0.0.1", PortaFechada())
         Assert.False(r.xOk)
         Assert.NotEqual("", r.xErro)
     End Sub
