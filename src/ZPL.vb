@@ -157,14 +157,20 @@ Public Class ZPL
 
         Catch ex As Exception
             xRetorno.xErro = ex.Message
+            clientSocket3.Close()
             Return xRetorno
         End Try
 
         If clientSocket3.Connected Then
 
             Dim outStream As Byte() = System.Text.Encoding.ASCII.GetBytes(eptZPL)
-            ' This write sits outside both Try blocks, so an exception from it reaches the caller.
-            serverStream3.Write(outStream, 0, outStream.Length)
+            ' An error in this write, such as the printer resetting the connection, becomes the
+            ' returned error, and the cleanup below still runs.
+            Try
+                serverStream3.Write(outStream, 0, outStream.Length)
+            Catch ex As Exception
+                xRetorno.xErro = ex.Message
+            End Try
             outStream = Nothing
         Else
             xRetorno.xErro = "Desconectado"
@@ -174,15 +180,18 @@ Public Class ZPL
         Try
 
             If Not IsNothing(clientSocket3) Then
-                ' Closing the client comes first. A blocked Read then throws and RunClient3 leaves
-                ' its loop, and Abort stops the thread if it is still running.
+                ' Closing the client comes first. A blocked Read then ends and RunClient3 leaves
+                ' its loop. The thread gets a second to end by itself, since aborting it while it
+                ' ends can crash Mono; Abort stops it only if it is still running after that.
                 clientSocket3.Close()
             End If
             If Not IsNothing(telnetThread3) Then
-                telnetThread3.Abort()
+                If Not telnetThread3.Join(1000) Then telnetThread3.Abort()
                 telnetThread3 = Nothing
             End If
 
+            ' A failed connection or write keeps its error and xOk False.
+            If xRetorno.xErro <> "" Then Return xRetorno
             xRetorno.xOk = True
 
             xRetorno.xErro = ""
@@ -210,7 +219,8 @@ Public Class ZPL
 
     ''' <summary>
     ''' Runs on the reader thread. The VB array bound is the upper index, so the buffer holds
-    ''' ReceiveBufferSize+1 bytes. The count from Read is not kept, and unread positions stay zero.
+    ''' ReceiveBufferSize+1 bytes. The count from Read is only tested for 0 (connection closed), and
+    ''' unread positions stay zero.
     ''' Any exception ends the thread silently.
     ''' </summary>
     Private Sub RunClient3()
@@ -225,7 +235,8 @@ Public Class ZPL
                 buffSize = clientSocket3.ReceiveBufferSize
                 Dim inStream3(buffSize) As Byte
 
-                serverStream3.Read(inStream3, 0, buffSize)
+                ' Read gives 0 once the printer has closed its side; the loop ends there.
+                If serverStream3.Read(inStream3, 0, buffSize) = 0 Then Exit While
                 GetDispData3(inStream3)
                 ' DispData3 is cleared right after, so readData3 holds only the text decoded from
                 ' the latest read.
@@ -242,7 +253,8 @@ Public Class ZPL
 
     ''' <summary>
     ''' Separates received bytes into display text and Telnet commands, and returns the number of
-    ''' data bytes. Zero bytes are skipped in every state, option bytes included.
+    ''' data bytes. Zero data bytes are skipped, since the unread end of the buffer is zero; an option
+    ''' byte of zero (binary) is read as any other option.
     ''' </summary>
     Function GetDispData3(ByRef RecvData3() As Byte) As Long
 
@@ -265,7 +277,7 @@ Public Class ZPL
 
         For Idx = 0 To RcvSize3
             TmpByte3 = RecvData3(Idx)
-            If TmpByte3 = 0 Then
+            If TmpByte3 = 0 AndAlso ModoOpcao3 = MOD_INIT Then
             Else
 
                 Select Case ModoOpcao3
@@ -281,8 +293,8 @@ Public Class ZPL
 
                     Case MOD_IAC_START
 
-                        ' After IAC, any verb not listed leaves the state at MOD_IAC_START, so the
-                        ' next byte is also read as a verb.
+                        ' IAC IAC is one data byte 255. Any other verb not listed (NOP, GA, ...)
+                        ' is a command of its own, and the next byte is data again.
                         Select Case TmpByte3
                             Case CMD_DONT
                                 ModoOpcao3 = MOD_DONT
@@ -294,6 +306,12 @@ Public Class ZPL
                                 ModoOpcao3 = MOD_WILL
                             Case CMD_SB
                                 ModoOpcao3 = MOD_SB
+                            Case CMD_IAC
+                                DispBuf3(Idx1) = TmpByte3
+                                Idx1 = Idx1 + 1
+                                ModoOpcao3 = MOD_INIT
+                            Case Else
+                                ModoOpcao3 = MOD_INIT
                         End Select
 
                     Case MOD_DO

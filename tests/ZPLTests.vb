@@ -47,6 +47,28 @@ Public Class ZPLTests
         Assert.Contains("DEBUG{Enviado com sucesso via socket.}", File.ReadAllText("C:\Dalnovio\Logs\log_" & DateTime.Now.ToString("ddMMyyyy") & ".log"))
     End Sub
 
+    ''' <summary>Labels sent one after another: each send ends its reader thread, and the process lives on.</summary>
+    <Fact>
+    Public Sub EnviaZebraMuitasVezesSeguidas()
+        Dim ouvinte As New TcpListener(IPAddress.Loopback, 0)
+        ouvinte.Start()
+        Dim impressora As New Thread(Sub()
+                                         Try
+                                             Do
+                                                 Using cliente = ouvinte.AcceptTcpClient()
+                                                     cliente.GetStream().CopyTo(Stream.Null)
+                                                 End Using
+                                             Loop
+                                         Catch ex As SocketException
+                                         End Try
+                                     End Sub) With {.IsBackground = True}
+        impressora.Start()
+        For i = 1 To 2000
+            Assert.True(New NorviNo.ZPL().EnviaZebra("^XA^XZ", "127.0.0.1", CType(ouvinte.LocalEndpoint, IPEndPoint).Port).xOk)
+        Next
+        ouvinte.Stop()
+    End Sub
+
     <Fact>
     Public Sub EnviaZebraAPortaFechadaDaErro()
         Dim r = New NorviNo.ZPL().EnviaZebra("^XA^XZ", "127.0.0.1", PortaFechada())
@@ -55,12 +77,13 @@ Public Class ZPLTests
     End Sub
 
     ''' <summary>
-    ''' The printer negotiates while a long label is being sent; the reader thread answers in one write.
+    ''' The printer negotiates while a long label is being sent, binary (option byte 0) among the options;
+    ''' the reader thread answers in one write.
     ''' </summary>
     <Fact>
     Public Sub EnviaZebraRespondeANegociacaoTelnet()
-        Dim negociacao As Byte() = {255, 253, 24, 255, 253, 31, 255, 253, 99, 255, 251, 1, 255, 250, 24, 1, 255, 240}
-        Dim resposta As Byte() = {255, 251, 24, 255, 251, 31, 255, 250, 31, 0, 132, 0, 0, 255, 240, 255, 252, 99, 255, 253, 1,
+        Dim negociacao As Byte() = {255, 253, 0, 255, 253, 24, 255, 253, 31, 255, 253, 99, 255, 251, 1, 255, 250, 24, 1, 255, 240}
+        Dim resposta As Byte() = {255, 251, 0, 255, 251, 24, 255, 251, 31, 255, 250, 31, 0, 132, 0, 0, 255, 240, 255, 252, 99, 255, 253, 1,
                                   255, 250, 24, 0, 86, 84, 49, 48, 48, 255, 240}
         Dim ouvinte As New TcpListener(IPAddress.Loopback, 0)
         ouvinte.Start()
