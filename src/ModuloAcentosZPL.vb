@@ -24,13 +24,13 @@ Module ModuloAcentosZPL
         retorno = retorno.Replace("Ê", vCaractereFH & "D2")
 
         retorno = retorno.Replace("ì", vCaractereFH & "8D")
-        retorno = retorno.Replace("í", vCaractereFH & "8D")
+        retorno = retorno.Replace("í", vCaractereFH & "A1")
 
         retorno = retorno.Replace("ò", vCaractereFH & "95")
         retorno = retorno.Replace("ó", vCaractereFH & "A2")
         retorno = retorno.Replace("õ", vCaractereFH & "E4")
         retorno = retorno.Replace("ô", vCaractereFH & "93")
-        retorno = retorno.Replace("Ó", vCaractereFH & "E3")
+        retorno = retorno.Replace("Ó", vCaractereFH & "E0")
         retorno = retorno.Replace("Õ", vCaractereFH & "E5")
         retorno = retorno.Replace("Ô", vCaractereFH & "E2")
 
@@ -206,7 +206,7 @@ Module ModuloAcentosZPL
 
         If IsNumeric(eptStringa) Then
             Dim resultado As Double
-            resultado = (Math.Round((Convert.ToInt32(eptStringa) * 0.676957), 0))
+            resultado = (Math.Round((Val(eptStringa) * 0.676957), 0))
             Return Format(resultado, "##0")
         Else
             Return eptStringa

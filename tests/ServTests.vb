@@ -54,7 +54,7 @@ Public Class ServTests
     <Fact>
     Public Sub AlteraZPLAcentosDoServEDoModulo()
         Assert.Equal("P_c3_a3o _c3_a7 _c2_b0", Srv.AlteraZPLAcentos("Pão ç °"))
-        Assert.Equal("P_C6o _87 _A7", NorviNo.ModuloAcentosZPL.AlteraZPLAcentos("Pão ç º"))
+        Assert.Equal("P_C6o _87 _A7 T_A1tulo _E0leo", NorviNo.ModuloAcentosZPL.AlteraZPLAcentos("Pão ç º Título Óleo"))
     End Sub
 
     <Fact>
