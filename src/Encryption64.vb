@@ -43,7 +43,7 @@ Public Class Encryption64
             cs.FlushFinalBlock()
             Return Convert.ToBase64String(ms.ToArray)
         Catch e As Exception
-            Return e.Message
+            Throw
         End Try
     End Function
 End Class

@@ -17,6 +17,8 @@ Public Class ModulosTests
         Assert.Equal("Etiqueta 123", cripto.Decrypt(cifrado, "chave123"))
         Assert.Equal("?!?", cripto.Decrypt(cifrado, "outra999"))
         Assert.Equal("?!?", cripto.Decrypt("isto nao e base64!", "chave123"))
+        ' A key shorter than 8 bytes is an error, not a ciphertext.
+        Assert.ThrowsAny(Of Exception)(Function() cripto.Encrypt("Etiqueta 123", "curta"))
     End Sub
 
     <Fact>
