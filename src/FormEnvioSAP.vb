@@ -52,6 +52,7 @@ Public Class FormEnvioSAP
             Load = False
         Catch ex As Exception
             Load = False
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -85,7 +86,7 @@ Public Class FormEnvioSAP
             DB = Nothing
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -217,7 +218,7 @@ Public Class FormEnvioSAP
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -33,9 +33,11 @@ Public Class FormEnvioSAPTests
     End Sub
 
     ''' <summary>Opens the form, ticks every label and printer, clicks the button: the messages shown.</summary>
-    Private Function Gerar(Optional pastaITF As String = "") As List(Of String)
+    Private Function Gerar(Optional pastaITF As String = "", Optional impressoraSemNome As Boolean = False) As List(Of String)
         Dim frm As New NorviNo.FormEnvioSAP
         frm.Show()
+        ' Ticking the printer grid's new-row line adds a row with no name.
+        If impressoraSemNome Then frm.DataGridViewImpressora.Rows.Add()
         For Each grade In {frm.DataGridViewEtiquetas, frm.DataGridViewImpressora}
             For Each linha As DataGridViewRow In grade.Rows
                 If Not linha.IsNewRow Then linha.Cells(1).Value = True
@@ -118,6 +120,10 @@ Public Class FormEnvioSAPTests
         Executar("update printers set Porta = ''")
         Assert.StartsWith("Erro ao enviar", Gerar().Single())
         Assert.False(File.Exists("C:/Dalnovio/ITF/CAIXA.itf"))
+
+        ' A ticked printer row with no name stops the loop with a message of its own.
+        Executar("delete from printers")
+        Assert.NotEqual(Sucesso, Gerar(impressoraSemNome:=True).Single())
     End Sub
 
 End Class
