@@ -329,7 +329,7 @@ Public Class FrmEtiquetasMov
             rtbDadosFixos.Focus()
             Exit Sub
         End If
-        If CType(CbOrigem.SelectedItem, CaricaCombo).Valor = "0" Then
+        If CType(CbOrigem.SelectedItem, CaricaCombo).Valor = "sistema" Then
             MsgBox("Selecionar origem dos dados", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -473,14 +473,16 @@ Public Class FrmEtiquetasMov
             End If
 
             ' A single statement for insert or update. DialogResult is set to OK only after it
-            ' runs without error. On error the form stays open with the stack trace shown.
+            ' runs without error. On error the connection is closed and the form stays open with
+            ' the error shown.
             eptCn.Execute(eptSql)
             eptCn.Close()
             eptCn = Nothing
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            MsgBox(ex.StackTrace)
+            eptCn.Close()
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
         End Try
     End Sub
 
@@ -529,13 +531,13 @@ Public Class FrmEtiquetasMov
                 ' ValorFixo is read as a comma-separated list, with the font size in the second
                 ' position.
                 Dim vFonte() As String = eptValorFixo.Split(",")
-                If eptValorFixo.Trim.Length > 0 Then
+                If eptValorFixo.Trim.Length > 0 AndAlso vFonte.Length > 1 Then
 
 
                     For eptIndice = 0 To ComboBoxFonte.Items.Count - 1
-                        ' There is no Exit For, so the last item containing the stored size stays
-                        ' selected.
-                        If ComboBoxFonte.Items.Item(eptIndice).ToString.Trim.Contains(vFonte(1).Trim) Then
+                        ' Only the item equal to the stored size is selected; with no comma there is
+                        ' no size to select.
+                        If ComboBoxFonte.Items.Item(eptIndice).ToString.Trim = vFonte(1).Trim Then
                             ComboBoxFonte.SelectedIndex = eptIndice
                         End If
                     Next
@@ -626,7 +628,7 @@ Public Class FrmEtiquetasMov
 
     ''' <summary>
     ''' Fills the product filter with Valor set to idProduto and text set to "id - Descricao3".
-    ''' Errors are swallowed, so the list may be empty or partial.
+    ''' An error is shown, and the list may then be empty or partial.
     ''' </summary>
     Private Sub CarregaProdutos()
         Dim eptCn As Connection
@@ -654,7 +656,7 @@ Public Class FrmEtiquetasMov
             CbSelProduto.DataSource = eptArr
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
         eptRs.Close()
         eptRs = Nothing

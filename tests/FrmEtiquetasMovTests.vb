@@ -134,6 +134,13 @@ Public Class FrmEtiquetasMovTests
         frm.rtbDadosFixos.Text = "Portugal"
         Assert.Empty(Concluir(frm))
         Assert.Equal({"Pais||String||FN7|ValorFixo|Portugal||0"}, Linhas())
+
+        ' ValorFixo holds the font size after its comma; with no comma there is none.
+        Executar("update etiquetasmov set ValorFixo = 'A0N,1' where idEtiquetas = " & Etiqueta)
+        Assert.Equal("1", Abrir(UltimoCampo()).ComboBoxFonte.SelectedItem)
+        Executar("update etiquetasmov set ValorFixo = 'A0N', CampoTipo = 'Int32' where idEtiquetas = " & Etiqueta)
+        frm = Abrir(UltimoCampo())
+        Assert.Equal({"Portugal", "Int32"}, {frm.rtbDadosFixos.Text, frm.CbTipoDados.SelectedValue})
     End Sub
 
     <Fact>
