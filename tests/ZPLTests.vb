@@ -59,7 +59,7 @@ Public Class ZPLTests
                                                      cliente.GetStream().CopyTo(Stream.Null)
                                                  End Using
                                              Loop
-                                         Catch ex As SocketException
+                                         Catch ex As Exception
                                          End Try
                                      End Sub) With {.IsBackground = True}
         impressora.Start()
