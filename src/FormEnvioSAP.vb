@@ -7,10 +7,10 @@ Public Class FormEnvioSAP
     ''' True only while the label grid is being filled, so the selection handler ignores the rows
     ''' added during loading.
     ''' </summary>
-    Private Load As Boolean = False
+    Private Carregando As Boolean = False
     ''' <summary>
     ''' DT holds one row per field (CampoZPL, CampoInterno) and DT2 only the fields with a non-blank
-    ''' ValorFixo. Both are refilled per template in ButtonGerar_Click and read by TrataramentoPRN,
+    ''' ValorFixo. Both are refilled per template in ButtonGerar_Click and read by TratamentoPRN,
     ''' so they must be filled before that call.
     ''' </summary>
     Dim DT As DataTable = New DataSetteste.DadosDataTable
@@ -24,7 +24,7 @@ Public Class FormEnvioSAP
     End Sub
     Private Sub CarregaEtiquetasLoad()
         Try
-            Load = True
+            Carregando = True
             Dim sSQL As String
 
             Dim DB As ADODB.Connection = ConectarDB()
@@ -49,9 +49,9 @@ Public Class FormEnvioSAP
             RS = Nothing
             DB.Close()
             DB = Nothing
-            Load = False
+            Carregando = False
         Catch ex As Exception
-            Load = False
+            Carregando = False
             MessageBox.Show(ex.Message)
         End Try
 
@@ -163,7 +163,7 @@ Public Class FormEnvioSAP
 
                                 'PESQUISA IMPRESSORAS PARA ENVIO
                                 For lnth1 As Integer = 0 To DataGridViewImpressora.Rows.Count - 2
-                                    Dim IDImpressora As String = DataGridViewImpressora.Rows(lnth1).Cells(0).Value.ToString.Trim
+                                    Dim NomeImpressora As String = DataGridViewImpressora.Rows(lnth1).Cells(0).Value.ToString.Trim
                                     Dim EnviarImp As Boolean = CBool(DataGridViewImpressora.Rows(lnth1).Cells(1).Value)
                                     If EnviarImp Then
 
@@ -173,20 +173,19 @@ Public Class FormEnvioSAP
                                         Dim CmdImp As New ADODB.Command
                                         CmdImp.ActiveConnection = DBImp
                                         CmdImp.CommandText = sSQL
-                                        CmdImp.Parameters.Append(CmdImp.CreateParameter("Nome", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(IDImpressora.Trim)), IDImpressora.Trim))
+                                        CmdImp.Parameters.Append(CmdImp.CreateParameter("Nome", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(NomeImpressora.Trim)), NomeImpressora.Trim))
                                         RSImp.Open(CmdImp, , ADODB.CursorTypeEnum.adOpenKeyset)
-                                        Dim IPShadow As String
+                                        Dim IPImpressora As String
                                         If RSImp.RecordCount > 0 Then
                                             Do Until RSImp.EOF
-                                                IPShadow = IIf(IsDBNull(RSImp.Fields("ip").Value.ToString), "", RSImp.Fields("ip").Value.ToString)
+                                                IPImpressora = IIf(IsDBNull(RSImp.Fields("ip").Value.ToString), "", RSImp.Fields("ip").Value.ToString)
                                                 Dim Porta As String = IIf(IsDBNull(RSImp.Fields("Porta").Value.ToString), "", RSImp.Fields("Porta").Value.ToString)
                                                 Dim PrinterWindows As String = IIf(IsDBNull(RSImp.Fields("PrinterWindows").Value.ToString), "", RSImp.Fields("PrinterWindows").Value.ToString)
                                                 Dim Driver As String = IIf(IsDBNull(RSImp.Fields("TipoPrinter").Value.ToString), "", RSImp.Fields("TipoPrinter").Value.ToString)
                                                 ' The path only supplies the directory.
                                                 ' PrinterWindows becomes the Driver argument and
                                                 ' TipoPrinter becomes TipoDriver.
-                                                TrataramentoPRN("C:\Dalnovio\Printers\" & Etiqueta & ".prn", CodZPL, Etiqueta, IPShadow, Porta, PrinterWindows, Driver)
-                                                IPShadow = IPShadow
+                                                TratamentoPRN("C:\Dalnovio\Printers\" & Etiqueta & ".prn", CodZPL, Etiqueta, IPImpressora, Porta, PrinterWindows, Driver)
                                                 RSImp.MoveNext()
                                             Loop
                                         End If
@@ -222,14 +221,13 @@ Public Class FormEnvioSAP
         End Try
     End Sub
 
-    Private Sub Datagridviewetiquetas_SelectedCahnged(sender As Object, e As EventArgs) Handles DataGridViewEtiquetas.SelectionChanged
+    Private Sub DataGridViewEtiquetas_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridViewEtiquetas.SelectionChanged
 
-        If Load = True Then
+        If Carregando = True Then
             Exit Sub
         End If
         Dim Linha As Integer = DataGridViewEtiquetas.CurrentCell.RowIndex
         Dim Etiqueta As String = DataGridViewEtiquetas.Rows(Linha).Cells(0).Value
-        Etiqueta = Etiqueta
 
     End Sub
 
@@ -238,7 +236,7 @@ Public Class FormEnvioSAP
     ''' the same content for each printer. Any exception here is shown and ends only this call; the
     ''' caller goes on with the next printer.
     ''' </summary>
-    Private Sub TrataramentoPRN(ByVal NomeArquivo As String, ByVal CodZPL As String, ByVal NomeZPL As String, ByVal IP As String, ByVal Porta As String, ByVal Driver As String, ByVal TipoDriver As String)
+    Private Sub TratamentoPRN(ByVal NomeArquivo As String, ByVal CodZPL As String, ByVal NomeZPL As String, ByVal IP As String, ByVal Porta As String, ByVal Driver As String, ByVal TipoDriver As String)
         Try
             'Variáveis
             Dim servidor As New Serv
@@ -335,7 +333,7 @@ Public Class FormEnvioSAP
             ' nothing and shows no message, though both files are still written.
             If TipoDriver = "Rede" Then
                 ' CInt throws on an empty or non-numeric port, which skips the ITF file as well.
-                Dim EnvioZebra As Object = ZComando.EnviaZebra(Codigonovo.Trim, IP, CInt(Porta))
+                Dim EnvioZebra As ZPL.RetornoZebra = ZComando.EnviaZebra(Codigonovo.Trim, IP, CInt(Porta))
                 If EnvioZebra.xErro <> "" Then
                     MessageBox.Show(EnvioZebra.xErro)
                 Else
