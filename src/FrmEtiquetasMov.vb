@@ -31,7 +31,7 @@ Public Class FrmEtiquetasMov
     ''' </summary>
     Dim vIdProduto As String
     Dim xLoad As Boolean
-    Dim Tamanhoelecionado As String = ""
+    Dim TamanhoSelecionado As String = ""
     Private Sub FrmEtiquetasMov_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' While True, CbOrigem_SelectedIndexChanged does not call CarregaCampos. Binding
         ' CbOrigem's DataSource in CarregaOrigem raises that event before the form is ready.
@@ -579,8 +579,7 @@ Public Class FrmEtiquetasMov
 
     Private Sub BtExcluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtExcluir.Click
         Dim eptRet As Integer = MsgBox("Tem certeza?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
-        ' 6 is the Yes result of MsgBox.
-        If eptRet = 6 Then
+        If eptRet = MsgBoxResult.Yes Then
             CancelaEtiquetaMov(vIdEtiquetaMov)
             ' OK also follows a delete, so the caller reloads its list either way.
             Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -634,7 +633,6 @@ Public Class FrmEtiquetasMov
         Dim eptCn As Connection
         Dim eptArr As New ArrayList
         Dim eptConc As String
-        eptCn = New ConnectionClass
         Dim eptRs As New Recordset
         Dim eptSql As String
         Dim eptDescricao As String

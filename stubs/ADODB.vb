@@ -36,10 +36,6 @@ Namespace ADODB
         End Sub
     End Class
 
-    Public Class ConnectionClass
-        Inherits Connection
-    End Class
-
     Public Class Recordset
         Private Tabela As DataTable
         Private Posicao As Integer
