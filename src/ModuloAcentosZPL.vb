@@ -56,10 +56,8 @@ Module ModuloAcentosZPL
         txtConvertida.Text = ""
         txtTexto.Text = eptZPL
 
-        Dim codigoExpedicao As String = ""
         Dim umaLinha As String
 
-        Dim txtGet As String
         Dim Resultado() As String
 
         Dim txtGetComando As String = ""

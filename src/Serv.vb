@@ -64,8 +64,8 @@ Public Class Serv
                 PastaCriar(local)
                 ' One file per day, named log_ddMMyyyy.log, so entries roll to a new file at local
                 ' midnight.
-                Dim aquivoNome As String = LocalPasta & "\log_" + (DateTime.Now.ToString("ddMMyyyy") + ".log")
-                File.AppendAllLines(aquivoNome, x)
+                Dim arquivoNome As String = LocalPasta & "\log_" + (DateTime.Now.ToString("ddMMyyyy") + ".log")
+                File.AppendAllLines(arquivoNome, x)
 
             End If
 
@@ -76,7 +76,7 @@ Public Class Serv
     Private Sub PastaCriar(local As String)
 
         If Not Directory.Exists(LocalPasta) Then
-            Dim pasta As DirectoryInfo = Directory.CreateDirectory(LocalPasta)
+            Directory.CreateDirectory(LocalPasta)
 
         End If
 
@@ -108,7 +108,7 @@ Public Class Serv
         Try
 
             xml = XElement.Load(LocalPasta & "\LogDalnovio.xml")
-            Dim nivelTexto As String = Convert.ToString(xml.Element("Nivel").Value)
+            Dim nivelTexto As String = xml.Element("Nivel").Value
             Return [Enum].Parse(GetType(LogNivel), nivelTexto, True)
 
         Catch ex As Exception
@@ -293,9 +293,7 @@ Public Class Serv
 
     Public Function TrataDecimal(Valor As String, QuantidadeCasas As Integer)
 
-        Dim VALOR_ As String = FormatNumber(Valor.Replace(".", ","), QuantidadeCasas)
-
-        Return VALOR_
+        Return FormatNumber(Valor.Replace(".", ","), QuantidadeCasas)
     End Function
 
     ''' <summary>
@@ -307,8 +305,7 @@ Public Class Serv
             buffer As Object = "", ii As Integer, jj As Integer
 
         If IsDBNull(xString) Then
-            Dim vazio As String = ""
-            Return vazio
+            Return ""
         End If
 
         jj = Len(digitado)
