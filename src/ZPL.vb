@@ -9,7 +9,7 @@ Public Class ZPL
 
     Private srv As New Serv
 
-    ''' <summary>Estrutura de Detornos.</summary>
+    ''' <summary>Estrutura de Retornos.</summary>
     Public Structure RetornoZebra
         Public xOk As Boolean
         Public xErro As String
